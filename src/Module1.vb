@@ -1,0 +1,16 @@
+Module Module1
+
+    Structure BTJgou
+        Dim ZDm As String
+        Dim ZDsx As Integer
+        Dim ZDc As Integer
+    End Structure
+
+    ''' <summary>
+    ''' The As clause applies to both, so Sjbiao and Myapplj are Strings.
+    ''' </summary>
+    Friend Sjbiao, Myapplj As String
+    Friend Mecjbiao As cjbiao
+    Friend zdtoU() As BTJgou
+
+End Module
