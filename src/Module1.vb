@@ -13,4 +13,9 @@ Module Module1
     Friend Mecjbiao As cjbiao
     Friend zdtoU() As BTJgou
 
+    Sub Main()
+        Mecjbiao = New cjbiao(Application.StartupPath)
+        Application.Run(Mecjbiao)
+    End Sub
+
 End Module

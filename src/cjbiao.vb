@@ -81,9 +81,9 @@ Public Class cjbiao
         For j% = ZiduanshU4 - 1 To xuanzshU + 1 Step -1
             '因为增加了一个, 反向移动.
             textBox1i(j%).Text = textBox1i(j% - 1).Text
-            textBox1j(j%).Text = textBox1j(j% - 1).Text
             Combo1i(j%).SelectedIndex = zdtoU(j% - 1).ZDsx
             Combo1i(j%).Text = Combo1i(j% - 1).Text
+            textBox1j(j%).Text = textBox1j(j% - 1).Text
             zdtoU(j%).ZDsx = zdtoU(j% - 1).ZDsx
         Next   '或写成 Array.Copy
 
@@ -109,15 +109,15 @@ Public Class cjbiao
             ' Each later row is copied up one place, front to back, over the selected row.
             For j% = xuanzshU To ZiduanshU4 - 2  '-----------------未测试---------------
                 textBox1i(j%).Text = textBox1i(j% + 1).Text
-                textBox1j(j%).Text = textBox1j(j% + 1).Text
                 Combo1i(j%).SelectedIndex = zdtoU(j% + 1).ZDsx
                 Combo1i(j%).Text = Combo1i(j% + 1).Text
+                textBox1j(j%).Text = textBox1j(j% + 1).Text
                 zdtoU(j%).ZDsx = zdtoU(j% + 1).ZDsx
             Next   '或写成 Array.Copy
 
             For j% = 0 To Me.Controls.Count
                 For Each kj As Control In Me.Controls
-                    If kj.Name = "tbi" + ZiduanshU4.ToString Or kj.Name = "tbj" + ZiduanshU4.ToString Or kj.Name = "cbi" + ZiduanshU4.ToString Then
+                    If kj.Name = "tbi" + (ZiduanshU4 - 1).ToString Or kj.Name = "tbj" + (ZiduanshU4 - 1).ToString Or kj.Name = "cbi" + (ZiduanshU4 - 1).ToString Then
                         Me.Controls.Remove(kj)
                     End If
                 Next
@@ -370,9 +370,9 @@ Public Class cjbiao
 
             nmbinars.Write(I%)  '可以累加取得数据字节长度, 不含表头.
             sjlulvchd% = sjlulvchd% + 4
-            ' The 24 covers the version, the 12-byte tag, the date and the field count. With 3
-            ' fields this writes 24 + 96 + 1 = 121.
-            nmbinars.Write((24 + zdtoU.Length * 32 + 1)) '标题长度.
+            ' The 24 covers the version, the 12-byte tag, the date and the field count, and the 4
+            ' the sum of lengths. With 3 fields this writes 24 + 96 + 4 = 124.
+            nmbinars.Write((24 + zdtoU.Length * 32 + 4)) '标题长度.
             sjlulvchd% = sjlulvchd% + 4
             I% = 0
             nmbinars.Write(I%)  '文件版本序号
@@ -472,7 +472,7 @@ Public Class cjbiao
             For j% = 2 To ZiduanshU4 - 1 '以上把TUH的字段类型读回--------------------------------------
 
                 '把每一个滚动ZDm字段名一个运行时增加文本框, 取名
-                If ZiduanshU4 >= 51 Then
+                If ZiduanshU4 > 52 Then
                     MsgBox("已满,请另增加表.")
                     Exit Sub
                 End If
@@ -481,7 +481,7 @@ Public Class cjbiao
                     Combo1i(j%) = New ComboBox
                     textBox1j(j%) = New TextBox
                     nyue = TextBox5.Left + 500
-                    nr = TextBox5.Top + (j% - 27) * 21
+                    nr = TextBox5.Top + (j% - 26) * 21
                     textBox1i(j%).Location = New Point(nyue, nr)
                     textBox1i(j%).Name = "tbi" & j%.ToString
                     textBox1i(j%).Text = Module1.zdtoU(j%).ZDm
@@ -573,10 +573,11 @@ Public Class cjbiao
         ZiduanshU4 += 1
         ' Rows 0 and 1 are the fixed id and 识别码 rows, so the first added field is index 2: after
         ' Load, 1 + 1 is raised to 3. The check lets j reach 51, the top index of the control
-        ' arrays.
+        ' arrays, and keeps the count at 52 when the table is full.
         If ZiduanshU4 < 3 Then
             ZiduanshU4 = 3
         ElseIf ZiduanshU4 > 52 Then
+            ZiduanshU4 = 52
             MsgBox("已满,请另增加表.")
             Exit Sub
         End If
