@@ -77,7 +77,9 @@ Public Class cjbiao
         ' The loop runs back to front so each row is copied down before it is overwritten. With
         ' six rows and row 2 selected, rows move 4→5, 3→4, 2→3, and row 2 keeps its old content
         ' for editing. Only ZDsx is moved in zdtoU; names and lengths stay in the text boxes,
-        ' which jlZDm reads at save.
+        ' which jlZDm reads at save. The combos' TextChanged handler moves xuanzshU, so the
+        ' selection is put back after the loop.
+        Dim nx% = xuanzshU
         For j% = ZiduanshU4 - 1 To xuanzshU + 1 Step -1
             '因为增加了一个, 反向移动.
             textBox1i(j%).Text = textBox1i(j% - 1).Text
@@ -86,6 +88,7 @@ Public Class cjbiao
             textBox1j(j%).Text = textBox1j(j% - 1).Text
             zdtoU(j%).ZDsx = zdtoU(j% - 1).ZDsx
         Next   '或写成 Array.Copy
+        xuanzshU = nx%
 
         textBox1i(xuanzshU).Focus()
 
@@ -125,8 +128,8 @@ Public Class cjbiao
 
             ZiduanshU4 = ZiduanshU4 - 1
 
-            If xuanzshU > ZiduanshU4 Then xuanzshU = ZiduanshU4
             xuanzshU = nx%
+            If xuanzshU >= ZiduanshU4 Then xuanzshU = ZiduanshU4 - 1
             If xuanzshU > 2 Then textBox1i(xuanzshU).Focus()
         Catch ex As Exception
         End Try
@@ -221,7 +224,6 @@ Public Class cjbiao
 
             nmbinars.Write(zdtoU3)
 
-            sjlulvchd% = 0 '删除前10字节读出
             sjlulvchd% += 12
             nw = Now.Year '显示数据: 2000-08-08  '4-2个字节 + 1个字节 + 1个字节
             ' The tag bytes are already written, so zdtoU3 is reused to hold the month and day
@@ -419,7 +421,7 @@ Public Class cjbiao
                 .Title = "打开数据表摸板"
                 .Filter = "表摸板|*.tuh"
                 .FileName = Module1.Myapplj + "\摸板\数据表1.csk"
-                .ShowDialog()
+                If .ShowDialog() <> DialogResult.OK Then Exit Sub
             End With
             nfilename = OpenFileDialog1.FileName
             uxmAndUh = IO.Path.GetFileNameWithoutExtension(nfilename)
@@ -468,6 +470,13 @@ Public Class cjbiao
             Next
             FileClose(fd%)
 
+            ' The rows of the table shown before come off the form, and no row stays selected.
+            For j% = 2 To 51
+                Me.Controls.Remove(textBox1i(j%))
+                Me.Controls.Remove(Combo1i(j%))
+                Me.Controls.Remove(textBox1j(j%))
+            Next
+            xuanzshU = 0
             ' Rows 0 and 1 are shown by the designer controls, so only rows 2 and up get controls.
             For j% = 2 To ZiduanshU4 - 1 '以上把TUH的字段类型读回--------------------------------------
 

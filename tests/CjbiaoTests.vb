@@ -79,6 +79,7 @@ Public Class CjbiaoTests
             w.Form.插入字段ToolStripMenuItem.PerformClick()
             Assert.Equal(7, w.Form.ZiduanshU4)
             Assert.Equal({"f2|6|12", "f3|6|13", "f3|6|13", "f4|6|14", "f5|6|15"}, Enumerable.Range(2, 5).Select(AddressOf w.Shown))
+            Assert.Same(w.Row(3)(0), w.Form.ActiveControl)
         End Using
         Using w As New Window
             w.Form.增加字段ToolStripMenuItem.PerformClick()
@@ -96,6 +97,11 @@ Public Class CjbiaoTests
             Assert.Equal(5, w.Form.ZiduanshU4)
             Assert.Equal({"f3|6|13", "f4|6|14", "f5|6|15"}, Enumerable.Range(2, 3).Select(AddressOf w.Shown))
             Assert.Equal({Nothing, Nothing, Nothing}, w.Row(5))
+            ' Once the last row is deleted, the row above it is the one selected.
+            w.Click(w.Row(4)(0))
+            w.Form.删除字段ToolStripMenuItem.PerformClick()
+            w.Form.插入字段ToolStripMenuItem.PerformClick()
+            Assert.Equal({"f3|6|13", "f4|6|14", "f4|6|14"}, Enumerable.Range(2, 3).Select(AddressOf w.Shown))
         End Using
         Using w As New Window
             w.Form.增加字段ToolStripMenuItem.PerformClick()
@@ -152,8 +158,8 @@ Public Class CjbiaoTests
                 Assert.Equal({48, 24 + 3 * 32 + 4, 0, 38438}, {r.ReadInt32, r.ReadInt32, r.ReadInt32, r.ReadInt32})
                 Assert.Equal(b.Length, r.BaseStream.Position)
             End Using
-            ' The temp copy holds the same header, up to and past its header length.
-            Assert.Equal(b.Take(132), File.ReadAllBytes(Path.Combine(w.Folder, "temp", "zdc30数据表1.tuh")).Take(132))
+            ' The temp copy holds the same header.
+            Assert.Equal(b, File.ReadAllBytes(Path.Combine(w.Folder, "temp", "zdc30数据表1.tuh")))
             ' A row whose length is not a number: nothing is written.
             w.Form.增加字段ToolStripMenuItem.PerformClick()
             w.FileName = Path.Combine(w.Folder, "二.tuh")
@@ -166,30 +172,46 @@ Public Class CjbiaoTests
 
     <Fact>
     Sub OpenTemplateRebuildsASavedTableOf52Fields()
-        Using w As New Window
-            For j = 2 To 51
+        Using w = FourRows()
+            Dim small = Path.Combine(w.Folder, "小.tuh")
+            w.FileName = small
+            w.Form.保存ToolStripMenuItem.PerformClick()
+            For j = 6 To 51
                 w.Form.增加字段ToolStripMenuItem.PerformClick()
                 If j Mod 2 = 0 Then w.SetRow(j, "f" & j, 6, CStr(j)) Else w.SetRow(j, "f" & j, 3)
             Next
             w.FileName = Path.Combine(w.Folder, "表2.tuh")
             w.Form.保存ToolStripMenuItem.PerformClick()
-            Using w2 As New Window
-                w2.FileName = w.FileName
-                w2.Form.打开模板ToolStripMenuItem.PerformClick()
-                Assert.Empty(w2.Said)
-                Assert.Equal("表2", w2.Form.TextBox1.Text)
-                Assert.Equal(52, w2.Form.ZiduanshU4)
-                For j = 2 To 51
-                    Assert.Equal(w.Shown(j), w2.Shown(j))
-                    Assert.Equal(w.Row(j)(0).Location, w2.Row(j)(0).Location)
-                Next
-            End Using
+            Dim rowAt = Function(j As Integer) w.Shown(j) & w.Row(j)(0).Location.ToString
+            Dim saved = Enumerable.Range(2, 50).Select(rowAt).ToList
+            ' The four rows open in place of the 52: the rows past them go, and so does the selection.
+            w.Click(w.Row(40)(0))
+            w.FileName = small
+            w.Form.打开模板ToolStripMenuItem.PerformClick()
+            Assert.Equal(saved.Take(4), Enumerable.Range(2, 4).Select(rowAt))
+            Assert.Null(w.Form.Controls("tbi6"))
+            w.Form.删除字段ToolStripMenuItem.PerformClick()
+            Assert.Equal(6, w.Form.ZiduanshU4)
+            ' The 52 open in place of the four, each row once.
+            w.FileName = Path.Combine(w.Folder, "表2.tuh")
+            w.Form.打开模板ToolStripMenuItem.PerformClick()
+            Assert.Equal({"成功保存", "成功保存"}, w.Said)
+            Assert.Equal("表2", w.Form.TextBox1.Text)
+            Assert.Equal(52, w.Form.ZiduanshU4)
+            Assert.Equal(saved, Enumerable.Range(2, 50).Select(rowAt))
+            Assert.All(Enumerable.Range(2, 50), Sub(j) Assert.Single(w.Form.Controls.Find("cbi" & j, False)))
         End Using
     End Sub
 
     <Fact>
     Sub OpenTemplateLoadsNothingFromAnotherFile()
         Using w As New Window
+            ' Cancel leaves the table and its name as they were.
+            w.Form.TextBox1.Text = "货品"
+            w.FileName = Nothing
+            w.Form.打开模板ToolStripMenuItem.PerformClick()
+            Assert.Empty(w.Said)
+            Assert.Equal("货品", w.Form.TextBox1.Text)
             Dim head = BitConverter.GetBytes(101).Concat(Text.Encoding.Unicode.GetBytes("tuhang")).Concat({7, 0, 1, 1, 5, 0, 0, 0})
             w.FileName = Path.Combine(w.Folder, "别.tuh")
             File.WriteAllBytes(w.FileName, head.Select(Function(x, i) If(i = 4, CByte(0), x)).Concat(New Byte(200) {}).ToArray)

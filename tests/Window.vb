@@ -6,8 +6,8 @@ Imports System.Reflection
 ''' <summary>
 ''' Opens a main window as the program does, works its rows as a user does, and answers the
 ''' file dialogs and message boxes that a menu item opens, from inside their modal loop
-''' (shared/NOTES.md): a file dialog gets FileName and its Save or Open button, a message box
-''' has its text kept in Said and is closed.
+''' (shared/NOTES.md): a file dialog gets FileName and its Save or Open button, or its Cancel
+''' button while FileName is Nothing, a message box has its text kept in Said and is closed.
 ''' </summary>
 Friend Class Window
     Implements IDisposable
@@ -56,8 +56,8 @@ Friend Class Window
                     f.Close()
                 Case "DialogForm"
                     Dim all = AllControls(f)
-                    all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-                    all.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                    If FileName IsNot Nothing Then all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+                    all.OfType(Of Button).First(Function(b) If(FileName Is Nothing, b.Text = "Cancel", b.Text = "Save" OrElse b.Text = "Open")).PerformClick()
             End Select
         Next
     End Sub
