@@ -11,7 +11,7 @@ Module Module1
     ''' </summary>
     Friend Sjbiao, Myapplj As String
     Friend Mecjbiao As cjbiao
-    Friend zdtoU() As BTJgou
+    Friend zdtou() As BTJgou
 
     Sub Main()
         Mecjbiao = New cjbiao(Application.StartupPath)

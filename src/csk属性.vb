@@ -4,7 +4,7 @@ Public Class csk属性
         '显示正在设计的数据表: 表名, 及 jlZDm 录到的每个字段的名称, 属性, 长度.
         Label1.Text = Module1.Sjbiao
         Dim nsx$
-        For Each zd As Module1.BTJgou In Module1.zdtoU
+        For Each zd As Module1.BTJgou In Module1.zdtou
             ' jlZDm stops at the first row whose length is not a number; the rows after it have no name.
             If zd.ZDm Is Nothing Then Exit For
             ' ZDsx is -1 when no type was chosen.

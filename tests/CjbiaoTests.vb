@@ -39,7 +39,7 @@ Public Class CjbiaoTests
             Assert.Equal(New Point(w.Form.TextBox5.Left + 500, w.Form.TextBox5.Top), w.Row(26)(0).Location)
             add.PerformClick()
             Assert.Equal({"已满,请另增加表."}, w.Said)
-            Assert.Equal(52, w.Form.ZiduanshU4)
+            Assert.Equal(52, w.Form.Ziduanshu)
             For j = 2 To 51
                 w.SetRow(j, "f" & j, 2)
             Next
@@ -77,14 +77,14 @@ Public Class CjbiaoTests
         Using w = FourRows()
             w.Click(w.Row(3)(0))
             w.Form.插入字段ToolStripMenuItem.PerformClick()
-            Assert.Equal(7, w.Form.ZiduanshU4)
+            Assert.Equal(7, w.Form.Ziduanshu)
             Assert.Equal({"f2|6|12", "f3|6|13", "f3|6|13", "f4|6|14", "f5|6|15"}, Enumerable.Range(2, 5).Select(AddressOf w.Shown))
             Assert.Same(w.Row(3)(0), w.Form.ActiveControl)
         End Using
         Using w As New Window
             w.Form.增加字段ToolStripMenuItem.PerformClick()
             w.Form.插入字段ToolStripMenuItem.PerformClick()
-            Assert.Equal(3, w.Form.ZiduanshU4)
+            Assert.Equal(3, w.Form.Ziduanshu)
             Assert.Null(w.Form.Controls("tbi3"))
         End Using
     End Sub
@@ -94,7 +94,7 @@ Public Class CjbiaoTests
         Using w = FourRows()
             w.Click(w.Row(2)(1))
             w.Form.删除字段ToolStripMenuItem.PerformClick()
-            Assert.Equal(5, w.Form.ZiduanshU4)
+            Assert.Equal(5, w.Form.Ziduanshu)
             Assert.Equal({"f3|6|13", "f4|6|14", "f5|6|15"}, Enumerable.Range(2, 3).Select(AddressOf w.Shown))
             Assert.Equal({Nothing, Nothing, Nothing}, w.Row(5))
             ' Once the last row is deleted, the row above it is the one selected.
@@ -106,7 +106,7 @@ Public Class CjbiaoTests
         Using w As New Window
             w.Form.增加字段ToolStripMenuItem.PerformClick()
             w.Form.删除字段ToolStripMenuItem.PerformClick()
-            Assert.Equal(3, w.Form.ZiduanshU4)
+            Assert.Equal(3, w.Form.Ziduanshu)
             Assert.NotNull(w.Form.Controls("tbi2"))
         End Using
     End Sub
@@ -191,13 +191,13 @@ Public Class CjbiaoTests
             Assert.Equal(saved.Take(4), Enumerable.Range(2, 4).Select(rowAt))
             Assert.Null(w.Form.Controls("tbi6"))
             w.Form.删除字段ToolStripMenuItem.PerformClick()
-            Assert.Equal(6, w.Form.ZiduanshU4)
+            Assert.Equal(6, w.Form.Ziduanshu)
             ' The 52 open in place of the four, each row once.
             w.FileName = Path.Combine(w.Folder, "表2.tuh")
             w.Form.打开模板ToolStripMenuItem.PerformClick()
             Assert.Equal({"成功保存", "成功保存"}, w.Said)
             Assert.Equal("表2", w.Form.TextBox1.Text)
-            Assert.Equal(52, w.Form.ZiduanshU4)
+            Assert.Equal(52, w.Form.Ziduanshu)
             Assert.Equal(saved, Enumerable.Range(2, 50).Select(rowAt))
             Assert.All(Enumerable.Range(2, 50), Sub(j) Assert.Single(w.Form.Controls.Find("cbi" & j, False)))
         End Using
@@ -217,7 +217,7 @@ Public Class CjbiaoTests
             File.WriteAllBytes(w.FileName, head.Select(Function(x, i) If(i = 4, CByte(0), x)).Concat(New Byte(200) {}).ToArray)
             w.Form.打开模板ToolStripMenuItem.PerformClick()
             Assert.Empty(w.Said)
-            Assert.Equal(1, w.Form.ZiduanshU4)
+            Assert.Equal(1, w.Form.Ziduanshu)
             ' A file that holds the tag but ends before its fields.
             w.FileName = Path.Combine(w.Folder, "短.tuh")
             File.WriteAllBytes(w.FileName, head.ToArray)
