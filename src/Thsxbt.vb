@@ -26,10 +26,8 @@ Public Class Thsxbt
     Friend Sub daoru(ByVal xiangmc() As String)  '  Parameter Name
         Dim i As Integer
         mcweiz = 0
-        Dim sx As String = ""
         For i = 0 To xiangmc.Length - 1
             xmc(i) = xiangmc(i)
-            sx = ""
             ' Zero means not found, so a later match replaces one at column 0.
             If mcweiz = 0 Then
                 If xmc(i) = "TextString" OrElse xmc(i) = "FNAME" OrElse xmc(i) = "fname" Then _

@@ -302,7 +302,7 @@ Public Class cjbiao
 
     Private Sub Bcbiaocsk()
         '表头内容
-        Dim fd%, zdnr$, zhdlsh&
+        Dim fd%, zdnr$
         Dim nw As Int16
         Dim nmstream As New IO.MemoryStream(4096)
         Dim nmbinars As New IO.BinaryWriter(nmstream)
@@ -326,7 +326,6 @@ Public Class cjbiao
             sjfilename = SaveFileDialog1.FileName
             fd% = FreeFile()
             sjlulvchd% = 0
-            zhdlsh& = 1
             ' Binary mode opens an existing file without truncating it, so any bytes past the new
             ' header stay in the file.
             FileOpen(fd%, sjfilename, OpenMode.Binary, OpenAccess.Write, OpenShare.LockReadWrite)
